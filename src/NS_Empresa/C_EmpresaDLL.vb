@@ -1,0 +1,29 @@
+Namespace NS_Empresa
+Public Class C_EmpresaDLL
+    Implements I_EmpresaDLL
+
+    Friend Empresa_Seleccionada As String
+    Friend Idioma As Integer
+
+    ''' <summary>
+    ''' ObrirAcc must run before ShowDialog because the form's Load queries BD.
+    ''' </summary>
+    Public Function SeleccioEmpresa(ByVal EmpresaActual As String, ByVal QuinIdioma As Integer) As String Implements I_EmpresaDLL.SeleccioEmpresa
+        Dim form As New F_EmpresaSel
+        Dim result As DialogResult
+        Dim Result_Empresa As String
+
+        'obrirem la connexió d'accés a dades
+        ObrirAcc()
+
+        form.EmpresaSeleccionada = EmpresaActual
+        form.Idioma = QuinIdioma
+
+        result = form.ShowDialog()
+        ' Returns Nothing when the user closes the dialog without a choice.
+        Result_Empresa = form.objEmpresaDLL.Empresa_Seleccionada
+
+        SeleccioEmpresa = Result_Empresa
+    End Function
+End Class
+End Namespace
