@@ -20,6 +20,8 @@ Public Class C_EmpresaDLL
         form.Idioma = QuinIdioma
 
         result = form.ShowDialog()
+        'tancarem la connexió d'accés a dades
+        TancarAcc()
         ' Returns Nothing when the user closes the dialog without a choice.
         Result_Empresa = form.objEmpresaDLL.Empresa_Seleccionada
 
