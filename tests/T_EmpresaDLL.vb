@@ -6,7 +6,8 @@ Imports MultiEmpresa.NS_Empresa
 Public Class T_EmpresaDLL
     Private Const RutaINI As String = "c:\calrenor\calrenor.ini"
     Private Const RutaLocal As String = "c:\calrenor\dadeslocals.mdb"
-    Private ReadOnly RutaBD As String = Path.GetFullPath("empreses_proves.db")
+    Private Const NomBD As String = "empreses_proves.db"
+    Private ReadOnly RutaBD As String = Path.GetFullPath(NomBD)
 
 #Region " Dades "
     ' Empreses inserides fora d'ordre de nom; la primera línia de l'INI és la base de dades
@@ -100,11 +101,11 @@ Public Class T_EmpresaDLL
         Dim ObertDurant As String = ""
 
         Assert.Null(Seleccionar("B2", Sub(Graella)
-                                          ObertDurant = Oberts("empreses_proves.db")
+                                          ObertDurant = Oberts(NomBD)
                                           Graella.FindForm().Close()
                                       End Sub))
         Assert.NotEqual("", ObertDurant)
-        Assert.Equal("", Oberts("empreses_proves.db"))
+        Assert.Equal("", Oberts(NomBD))
     End Sub
 
     <Fact>
