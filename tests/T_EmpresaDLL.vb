@@ -110,6 +110,11 @@ Public Class T_EmpresaDLL
 
     <Fact>
     Public Sub FitxersQueFalten_ArribenComExcepcio()
+        ' Sense la base de dades local, la d'empreses tampoc no queda oberta
+        File.Delete(RutaLocal)
+        Assert.ThrowsAny(Of SqliteException)(Function() New C_EmpresaDLL().SeleccioEmpresa("", 0))
+        Assert.Equal("", Oberts(NomBD))
+
         File.WriteAllText(RutaINI, Path.GetFullPath("no_hi_es.db"))
         Assert.ThrowsAny(Of SqliteException)(Function() New C_EmpresaDLL().SeleccioEmpresa("", 0))
 

@@ -13,15 +13,18 @@ Public Class C_EmpresaDLL
         Dim result As DialogResult
         Dim Result_Empresa As String
 
-        'obrirem la connexió d'accés a dades
-        ObrirAcc()
+        Try
+            'obrirem la connexió d'accés a dades
+            ObrirAcc()
 
-        form.EmpresaSeleccionada = EmpresaActual
-        form.Idioma = QuinIdioma
+            form.EmpresaSeleccionada = EmpresaActual
+            form.Idioma = QuinIdioma
 
-        result = form.ShowDialog()
-        'tancarem la connexió d'accés a dades
-        TancarAcc()
+            result = form.ShowDialog()
+        Finally
+            'tancarem la connexió d'accés a dades, també si no s'ha pogut obrir del tot
+            TancarAcc()
+        End Try
         ' Returns Nothing when the user closes the dialog without a choice.
         Result_Empresa = form.objEmpresaDLL.Empresa_Seleccionada
 
