@@ -111,11 +111,14 @@ Public Class F_EmpresaSel
         Dim Fila As Object
         Dim StrGrupCli As String
 
+        ' Un doble clic a la capçalera (fila -1) no tria cap empresa
+        If e.RowIndex < 0 Then Exit Sub
+
         ' Carreguem en el camp
         Fila = BS_EmpresaSel.Current
         StrGrupCli = CType(Fila, DataRowView).Item("NIF_EMP").ToString
 
-        ' If the dialog closes without a double-click, this stays Nothing.
+        ' If the dialog closes without a double-click on a row, this stays Nothing.
         objEmpresaDLL.Empresa_Seleccionada = StrGrupCli
 
         Me.Close()

@@ -67,9 +67,14 @@ Public Class T_EmpresaDLL
     Public Sub DobleClic_RetornaElNifDeLaFila()
         Dim Columnes As String = ""
         Dim NIF As String = Seleccionar("", Sub(Graella)
+                                                Dim DobleClic As Reflection.MethodInfo = GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+
                                                 Columnes = Graella.Columns(0).HeaderText & "," & Graella.Columns(1).HeaderText
+                                                ' Un doble clic a la capçalera (fila -1) no tria la fila actual. La graella de Mono
+                                                ' no l'envia, la de .NET sí: el passem directament al diàleg
+                                                Graella.FindForm().GetType().GetMethod("G_EmpresaSel_CellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Graella.FindForm(), New Object() {Graella, New DataGridViewCellEventArgs(0, -1)})
                                                 Graella.CurrentCell = Graella.Rows(1).Cells(0)
-                                                GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Graella, New Object() {New DataGridViewCellEventArgs(0, 1)})
+                                                DobleClic.Invoke(Graella, New Object() {New DataGridViewCellEventArgs(0, 1)})
                                             End Sub)
 
         Assert.Equal("Codi,Empresa", Columnes)
