@@ -109,33 +109,33 @@ Public Class F_EmpresaSel
 
     Private Sub G_EmpresaSel_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles G_EmpresaSel.CellDoubleClick
         Dim Fila As Object
-        Dim StrGrupCli As String
+        Dim StrNifEmp As String
 
         ' Un doble clic a la capçalera (fila -1) no tria cap empresa
         If e.RowIndex < 0 Then Exit Sub
 
         ' Carreguem en el camp
         Fila = BS_EmpresaSel.Current
-        StrGrupCli = CType(Fila, DataRowView).Item("NIF_EMP").ToString
+        StrNifEmp = CType(Fila, DataRowView).Item("NIF_EMP").ToString
 
         ' If the dialog closes without a double-click on a row, this stays Nothing.
-        objEmpresaDLL.Empresa_Seleccionada = StrGrupCli
+        objEmpresaDLL.Empresa_Seleccionada = StrNifEmp
 
         Me.Close()
     End Sub
 
     Private Sub G_EmpresaSel_CellFormatting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles G_EmpresaSel.CellFormatting
-        Dim _StrGrupCli As Object
-        Dim StrGrupCli As String
+        Dim _StrNifEmp As Object
+        Dim StrNifEmp As String
 
         ' Carreguem en el camp
-        _StrGrupCli = G_EmpresaSel.Rows(e.RowIndex).Cells("NIF_EMP").Value
+        _StrNifEmp = G_EmpresaSel.Rows(e.RowIndex).Cells("NIF_EMP").Value
         ' A null code is treated as empty text. VB string comparison also treats Nothing as empty,
         ' so such a row is highlighted when no current company was passed.
-        StrGrupCli = ""
-        If Not _StrGrupCli Is DBNull.Value Then
+        StrNifEmp = ""
+        If Not _StrNifEmp Is DBNull.Value Then
             Try
-                StrGrupCli = CType(_StrGrupCli, String)
+                StrNifEmp = CType(_StrNifEmp, String)
             Catch ex As Exception
                 ' A code that cannot be converted keeps the default cell style.
                 Exit Sub
@@ -143,7 +143,7 @@ Public Class F_EmpresaSel
         End If
 
         ' Exact, case-sensitive match. It runs for every cell, so the whole row turns green.
-        If StrGrupCli = EmpresaSeleccionada Then
+        If StrNifEmp = EmpresaSeleccionada Then
             e.CellStyle.BackColor = Drawing.Color.LightGreen
         End If
     End Sub
