@@ -27,7 +27,7 @@ Public Class F_EmpresaSel
     Public objEmpresaDLL As New NS_Empresa.C_EmpresaDLL
 
     Friend Idioma As Integer
-    Friend EmpresaSeleccionada As String
+    Friend EmpresaActual As String
 #End Region
 
 
@@ -143,7 +143,7 @@ Public Class F_EmpresaSel
         End If
 
         ' Exact, case-sensitive match. It runs for every cell, so the whole row turns green.
-        If StrNifEmp = EmpresaSeleccionada Then
+        If StrNifEmp = EmpresaActual Then
             e.CellStyle.BackColor = Drawing.Color.LightGreen
         End If
     End Sub

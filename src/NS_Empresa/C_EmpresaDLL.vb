@@ -17,7 +17,7 @@ Public Class C_EmpresaDLL
             'obrirem la connexió d'accés a dades
             ObrirAcc()
 
-            form.EmpresaSeleccionada = EmpresaActual
+            form.EmpresaActual = EmpresaActual
             form.Idioma = QuinIdioma
 
             result = form.ShowDialog()
