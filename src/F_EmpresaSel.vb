@@ -53,7 +53,7 @@ Public Class F_EmpresaSel
     ''' SELECT order.
     ''' </summary>
     Private Sub G_EmpresaSel_Init()
-        Dim CMD_EmpresaSel As New OleDbCommand
+        Dim CMD_EmpresaSel As OleDbCommand
 
         CMD_EmpresaSel = M_Connexio.BD.CreateCommand()
         CMD_EmpresaSel.CommandText = CEmpresaSel()
@@ -98,25 +98,19 @@ Public Class F_EmpresaSel
     End Sub
 
     Private Function CEmpresaSel() As String
-        Dim Comanda As String
-
         ' Keep NIF_EMP first and RAO_SOCIAL_EMP second, since G_EmpresaSel_Init relabels columns
         ' by position.
-        Comanda = "SELECT NIF_EMP, RAO_SOCIAL_EMP FROM EMPRESES ORDER BY RAO_SOCIAL_EMP"
-
-        CEmpresaSel = Comanda
+        CEmpresaSel = "SELECT NIF_EMP, RAO_SOCIAL_EMP FROM EMPRESES ORDER BY RAO_SOCIAL_EMP"
     End Function
 
     Private Sub G_EmpresaSel_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles G_EmpresaSel.CellDoubleClick
-        Dim Fila As Object
         Dim StrNifEmp As String
 
         ' Un doble clic a la capçalera (fila -1) no tria cap empresa
         If e.RowIndex < 0 Then Exit Sub
 
         ' Carreguem en el camp
-        Fila = BS_EmpresaSel.Current
-        StrNifEmp = CType(Fila, DataRowView).Item("NIF_EMP").ToString
+        StrNifEmp = CType(BS_EmpresaSel.Current, DataRowView).Item("NIF_EMP").ToString
 
         ' If the dialog closes without a double-click on a row, this stays Nothing.
         objEmpresaDLL.Empresa_Seleccionada = StrNifEmp

@@ -10,8 +10,6 @@ Public Class C_EmpresaDLL
     ''' </summary>
     Public Function SeleccioEmpresa(ByVal EmpresaActual As String, ByVal QuinIdioma As Integer) As String Implements I_EmpresaDLL.SeleccioEmpresa
         Dim form As New F_EmpresaSel
-        Dim result As DialogResult
-        Dim Result_Empresa As String
 
         Try
             'obrirem la connexió d'accés a dades
@@ -20,15 +18,13 @@ Public Class C_EmpresaDLL
             form.EmpresaActual = EmpresaActual
             form.Idioma = QuinIdioma
 
-            result = form.ShowDialog()
+            form.ShowDialog()
         Finally
             'tancarem la connexió d'accés a dades, també si no s'ha pogut obrir del tot
             TancarAcc()
         End Try
         ' Returns Nothing when the user closes the dialog without a choice.
-        Result_Empresa = form.objEmpresaDLL.Empresa_Seleccionada
-
-        SeleccioEmpresa = Result_Empresa
+        SeleccioEmpresa = form.objEmpresaDLL.Empresa_Seleccionada
     End Function
 End Class
 End Namespace
