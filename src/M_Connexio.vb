@@ -38,7 +38,7 @@ Module M_Connexio
         ' Base de dades local
         DL = New OleDbConnection
         ' The local database path is fixed and is not read from the INI file.
-        StrBD = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=c:\calrenor\dadeslocals.mdb"
+        StrBD = String_ACC & "c:\calrenor\dadeslocals.mdb"
         DL.ConnectionString = StrBD
         DL.Open()
     End Sub
